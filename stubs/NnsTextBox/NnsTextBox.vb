@@ -1,0 +1,5 @@
+Namespace NnsTextBox
+    Public Class NnsTextBox
+        Inherits TextBox
+    End Class
+End Namespace
