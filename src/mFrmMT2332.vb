@@ -391,6 +391,8 @@ Partial Public Class mFrmMT2332
             ' writes settings back and releases everything, so this hidden form lives only as long
             ' as the dialog.
             .ShowDialog()
+            ' Mono closes no disabled form, and this one is disabled in InitializeComponent.
+            Me.Enabled = True
             Me.Close()
         End With
     End Sub

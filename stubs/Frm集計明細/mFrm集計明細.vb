@@ -78,8 +78,7 @@ Namespace Frm集計明細
             Return DialogResult.OK
         End Function
 
-        Private Sub mFrm集計明細_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-            Me.Refresh()
+        Private Sub mFrm集計明細_Load(sender As Object, e As EventArgs) Handles Me.Load
             Try
                 sub集計実行()
             Finally

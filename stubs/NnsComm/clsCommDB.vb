@@ -8,6 +8,7 @@ Imports Npgsql
 Namespace NnsComm
 
     ''' <summary>設定ファイル INI\初期設定.xml の内容（すべて文字列）</summary>
+    <XmlRoot("初期設定")>
     Public Class clsXml初期設定
         Public Xml会社 As String = "1"
         Public Xml店舗 As String = "0"
