@@ -19,10 +19,16 @@ Friend Class ProgramRun
 
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly CommDB As New TestCommDB
-    Private ReadOnly mSteps As New Queue(Of Func(Of Boolean))
+    Private mSteps As New Queue(Of Func(Of Boolean))
+    Private ReadOnly mNested As New HashSet(Of Func(Of Boolean))
+    Private mintDepth As Integer
+    Private mintDone As Integer
+    Private mblnShown As Boolean
     Private mError As Exception
     Private mStarted As Date
     Private mblnRunning As Boolean
+    Private mblnPosted As Boolean
+    Private mPosted As Date
 
     Public Shared ReadOnly Property Dialog As Frmプリント範囲.mFrmプリント範囲
         Get
@@ -50,15 +56,17 @@ Friend Class ProgramRun
 
     ''' <summary>Waits until a form of the type is shown, then runs the action on it.</summary>
     Public Function OnForm(Of T As Form)(ByVal act As Action(Of T)) As ProgramRun
-        Return AndThen(Function()
-                         For Each frm As Form In Application.OpenForms
-                             If TypeOf frm Is T AndAlso frm.Visible Then
-                                 act(CType(frm, T))
-                                 Return True
-                             End If
-                         Next
-                         Return False
-                     End Function)
+        Dim stepFunc As Func(Of Boolean) = Function()
+                                               For Each frm As Form In Application.OpenForms
+                                                   If TypeOf frm Is T AndAlso frm.Visible Then
+                                                       act(CType(frm, T))
+                                                       Return True
+                                                   End If
+                                               Next
+                                               Return False
+                                           End Function
+        mNested.Add(stepFunc)
+        Return AndThen(stepFunc)
     End Function
 
     ''' <summary>Writes the settings file with changes made to the shipped one.</summary>
@@ -79,62 +87,75 @@ Friend Class ProgramRun
 
     Private Sub RunOnUiThread()
         ResetGlobals()
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, AddressOf Tick
         Dim onError As Threading.ThreadExceptionEventHandler = Sub(sender, e)
                                                                    If mError Is Nothing Then mError = e.Exception
                                                                End Sub
         AddHandler Application.ThreadException, onError
+        Dim invoker As New Control
+        invoker.CreateControl()
         mStarted = Now
         mblnRunning = True
-        Dim thWatch As New Thread(AddressOf WatchMessageBoxes) With {.IsBackground = True}
-        thWatch.Start()
-        tmr.Start()
+        Dim thDriver As New Thread(Sub() Drive(invoker)) With {.IsBackground = True}
+        thDriver.Start()
         Application.Run(New mFrmMT2332)
         mblnRunning = False
+        thDriver.Join()
         RemoveHandler Application.ThreadException, onError
-        tmr.Stop()
-        tmr.Dispose()
+        invoker.Dispose()
     End Sub
 
-    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+    ' Posts a tick to the UI thread every 50 ms. A posted call also runs inside the program's modal
+    ' loops and message boxes, where a WinForms timer stops under Mono.
+    Private Sub Drive(ByVal invoker As Control)
+        While mblnRunning
+            Thread.Sleep(50)
+            'a call posted while a modal loop closes can be lost under Mono: post again after a while
+            If Not mblnPosted OrElse (Now - mPosted).TotalSeconds > 1 Then
+                mblnPosted = True
+                mPosted = Now
+                invoker.BeginInvoke(New MethodInvoker(AddressOf Tick))
+            End If
+        End While
+    End Sub
+
+    Private Sub Tick()
+        mblnPosted = False
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+            If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible Then
+                Messages.Add(MessageText(frm))
+                frm.Close()
+                Return
+            End If
+        Next
         If mError Is Nothing AndAlso (Now - mStarted).TotalSeconds > 90 Then
-            mError = New TimeoutException("a step did not finish; messages: " & String.Join(" / ", Messages))
+            mError = New TimeoutException("step " & mintDone & " did not finish (depth " & mintDepth & "); messages: " & String.Join(" / ", Messages))
         End If
         If mError IsNot Nothing Then
-            For Each frm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
                 If frm.Visible AndAlso frm IsNot Dialog Then frm.Close()
             Next
             Dialog.Close()
             Return
         End If
-        If mSteps.Count = 0 OrElse Not Dialog.Visible Then Return
+        If mSteps.Count = 0 OrElse Not mblnShown OrElse Not Dialog.Visible Then Return
         Dim stepFunc As Func(Of Boolean) = mSteps.Peek()
+        'a step runs once the step before it has returned, except one that waits for a form it opened
+        If mintDepth > 0 AndAlso Not mNested.Contains(stepFunc) Then Return
+        mSteps.Dequeue()
+        mintDepth += 1
         Try
-            If stepFunc() AndAlso mSteps.Count > 0 AndAlso mSteps.Peek() Is stepFunc Then mSteps.Dequeue()
+            If stepFunc() Then
+                mintDone += 1
+            Else
+                mSteps = New Queue(Of Func(Of Boolean))({stepFunc}.Concat(mSteps))
+            End If
         Catch ex As Exception
             mError = ex
+        Finally
+            mintDepth -= 1
         End Try
     End Sub
 
-    ''' <summary>Closes each message box the program shows (its loop stops the timer) and keeps its text.</summary>
-    Private Sub WatchMessageBoxes()
-        While mblnRunning
-            Thread.Sleep(200)
-            Try
-                For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
-                    If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible Then
-                        frm.Invoke(Sub()
-                                       Messages.Add(MessageText(frm))
-                                       frm.Close()
-                                   End Sub)
-                    End If
-                Next
-            Catch ex As InvalidOperationException
-                'the list of forms changed while it was read
-            End Try
-        End While
-    End Sub
 
     Private Shared Function MessageText(ByVal frm As Form) As String
         For Each fld In frm.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -162,6 +183,7 @@ Friend Class ProgramRun
         gobj日付管理 = New NnsComm.cls日付管理
         gobjPassWord = New NnsComm.FrmPassWord
         gFrmプリント範囲 = New Frmプリント範囲.mFrmプリント範囲
+        AddHandler gFrmプリント範囲.Shown, Sub() mblnShown = True
         gFrm集計明細 = New Frm集計明細.mFrm集計明細
         mcnnMate = New NpgsqlConnection
         gdtbMain = New DataTable
