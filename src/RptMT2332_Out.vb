@@ -70,11 +70,12 @@ Public Class RptMT2332_Out
 
         Me.GrpFTENPO.Visible = True
 
-        ' With gintIni下代表示 = 0, only the DKEI, H_DKEI, N_DKEI and TOTAL_DKEI boxes and the
-        ' captions lblH4, lblH11 and lblH12 are hidden, in both the detail and the store footer.
-        ' The DKEI ratio boxes and YOSAN are left as they are.
+        ' With gintIni下代表示 = 0, only the DKEI, H_DKEI, N_DKEI and TOTAL_DKEI boxes and their
+        ' captions lblH4, lblH5, lblH11 and lblH12 are hidden, in both the detail and the store
+        ' footer. The DKEI ratio boxes and YOSAN are left as they are.
         If gintIni下代表示 = 0 Then
             Me.lblH4.Visible = False
+            Me.lblH5.Visible = False
 
             Me.lblH11.Visible = False
             Me.lblH12.Visible = False

@@ -155,21 +155,23 @@ Public Class CsvTests
 
 End Class
 
-''' <summary>Rows of the tests' own in the database stand-in (store 9, maker 109).</summary>
+''' <summary>Rows of the tests' own in the database stand-in (stores 7 and 9, maker 109).</summary>
 Friend Module TestData
     Private mblnLoaded As Boolean
 
     Public Sub Load()
         If mblnLoaded Then Return
-        ProgramRun.Sql("DELETE FROM sirzm WHERE tenpo = 9; DELETE FROM tenpo WHERE tenpo = 9; DELETE FROM maker WHERE maker = 109;" &
-            "INSERT INTO tenpo VALUES (1, 9, 'テスト店'); INSERT INTO maker VALUES (1, 109, 'テストメーカー');" &
+        ProgramRun.Sql("DELETE FROM sirzm WHERE tenpo IN (7, 9); DELETE FROM tenpo WHERE tenpo IN (7, 9); DELETE FROM maker WHERE maker = 109;" &
+            "INSERT INTO tenpo VALUES (1, 7, 'ルール店'), (1, 9, 'テスト店'); INSERT INTO maker VALUES (1, 109, 'テストメーカー');" &
             "INSERT INTO sirzm (sir_date, tenpo, maker, sir_kosu, sir_ukei, sir_dkei, sir_h_kosu, sir_h_ukei, sir_h_dkei, sir_n_dkei, sir_b_ukei) VALUES" &
             " (20240131, 9, 109, 50, 0, 0, 0, 0, 0, 0, 0), (20240201, 9, 109, 3, 300, 200, 0, 0, 0, 0, 0)," &
             " (20240229, 9, 109, 4, 400, 250, -1, -100, -60, -5, -20), (20240301, 9, 109, 100, 0, 0, 0, 0, 0, 0, 0)," &
             " (20240401, 9, 109, 1000, 0, 0, 0, 0, 0, 0, 0), (20230201, 9, 109, 1, 100, 70, 0, 0, 0, 0, 0)," &
             " (20230228, 9, 109, 2, 200, 130, 0, 0, 0, 0, 0), (20230301, 9, 109, 70, 0, 0, 0, 0, 0, 0, 0)," &
             " (20230331, 9, 109, 7, 0, 0, 0, 0, 0, 0, 0), (20220401, 9, 109, 9, 0, 0, 0, 0, 0, 0, 0)," &
-            " (20230401, 9, 109, 11, 0, 0, 0, 0, 0, 0, 0)")
+            " (20230401, 9, 109, 11, 0, 0, 0, 0, 0, 0, 0), (20250110, 7, 109, 120, 0, 0, 0, 0, 0, 0, 0)," &
+            " (20240110, 7, 109, 100, 0, 0, 0, 0, 0, 0, 0), (20250110, 7, 101, 30, 0, 0, 0, 0, 0, 0, 0)," &
+            " (20240110, 7, 101, 100, 0, 0, 0, 0, 0, 0, 0), (20250110, 7, 102, 5, 0, 0, 0, 0, 0, 0, 0)")
         mblnLoaded = True
     End Sub
 End Module
