@@ -78,28 +78,8 @@ Namespace NnsComm
         Public Function FncMAKER_DataTable_Get_A(ByVal dtb As DataTable, ByVal blnItemTenpo As Boolean, ByVal blnAllTenpo As Boolean,
                                                  ByVal intTenpoFrom As Integer, ByVal intTenpoTo As Integer,
                                                  ByVal intMakerFrom As Integer, ByVal intMakerTo As Integer) As Boolean
-            Dim lstTenpo As New List(Of Integer)
-            Dim lstMaker As New List(Of Integer)
-            Using cmd As New NpgsqlCommand("SELECT tenpo FROM tenpo WHERE kaisya = @k AND tenpo BETWEEN @f AND @t ORDER BY tenpo", mcnnMate)
-                cmd.Parameters.AddWithValue("k", mintKaisya)
-                cmd.Parameters.AddWithValue("f", intTenpoFrom)
-                cmd.Parameters.AddWithValue("t", intTenpoTo)
-                Using rdr = cmd.ExecuteReader()
-                    While rdr.Read()
-                        lstTenpo.Add(rdr.GetInt32(0))
-                    End While
-                End Using
-            End Using
-            Using cmd As New NpgsqlCommand("SELECT maker FROM maker WHERE kaisya = @k AND maker BETWEEN @f AND @t ORDER BY maker", mcnnMate)
-                cmd.Parameters.AddWithValue("k", mintKaisya)
-                cmd.Parameters.AddWithValue("f", intMakerFrom)
-                cmd.Parameters.AddWithValue("t", intMakerTo)
-                Using rdr = cmd.ExecuteReader()
-                    While rdr.Read()
-                        lstMaker.Add(rdr.GetInt32(0))
-                    End While
-                End Using
-            End Using
+            Dim lstTenpo As List(Of Integer) = pfcCodes("tenpo", intTenpoFrom, intTenpoTo)
+            Dim lstMaker As List(Of Integer) = pfcCodes("maker", intMakerFrom, intMakerTo)
             If blnItemTenpo Then
                 For Each intTenpo As Integer In lstTenpo
                     For Each intMaker As Integer In lstMaker
@@ -113,6 +93,22 @@ Namespace NnsComm
                 Next
             End If
             Return True
+        End Function
+
+        ''' <summary>会社のマスタ（tenpo または maker）のコード From～To を順に返す</summary>
+        Private Function pfcCodes(ByVal strTable As String, ByVal intFrom As Integer, ByVal intTo As Integer) As List(Of Integer)
+            Dim lst As New List(Of Integer)
+            Using cmd As New NpgsqlCommand("SELECT " & strTable & " FROM " & strTable & " WHERE kaisya = @k AND " & strTable & " BETWEEN @f AND @t ORDER BY 1", mcnnMate)
+                cmd.Parameters.AddWithValue("k", mintKaisya)
+                cmd.Parameters.AddWithValue("f", intFrom)
+                cmd.Parameters.AddWithValue("t", intTo)
+                Using rdr = cmd.ExecuteReader()
+                    While rdr.Read()
+                        lst.Add(rdr.GetInt32(0))
+                    End While
+                End Using
+            End Using
+            Return lst
         End Function
 
         Private Sub psbAddRow(ByVal dtb As DataTable, ByVal intTenpo As Integer, ByVal intMaker As Integer)
