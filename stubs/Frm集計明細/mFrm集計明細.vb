@@ -71,7 +71,7 @@ Namespace Frm集計明細
             gblnFrmDisp = False
         End Sub
 
-        ''' <summary>集計を実行する。gblnFrmDisp なら実行中この画面を表示する。</summary>
+        ''' <summary>集計を実行する。gblnFrmDisp ならこの画面を開き、その Load で実行して閉じる（Mono は Shown で閉じると止まる）。</summary>
         Public Shadows Function ShowDialog() As DialogResult
             If gblnFrmDisp Then Return MyBase.ShowDialog()
             sub集計実行()
@@ -132,7 +132,7 @@ Namespace Frm集計明細
             Dim strSQL As String = "SELECT" & strHint & " " & String.Join(", ", lstSelect) & " FROM sirzm"
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", lstWhere)
             If lstGroup.Count > 0 Then
-                strSQL &= " GROUP BY " & String.Join(", ", lstGroup) & " HAVING COUNT(*) > 0 ORDER BY " & String.Join(", ", lstGroup)
+                strSQL &= " GROUP BY " & String.Join(", ", lstGroup) & " ORDER BY " & String.Join(", ", lstGroup)
             End If
             cmd.CommandText = strSQL
 
