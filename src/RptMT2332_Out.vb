@@ -436,7 +436,7 @@ Public Class RptMT2332_Out
                             End If
                             Call dtbTitle.Rows.Add(drow)	              '行のデータテーブルへの追加
                         End If
-                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 10 Then
+                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 11 Then
                             intJ = intJ + 1
                             drow = dtbTitle.NewRow()                    '新規行の作成
                             drow("POSY") = .gudt項目Data(i).mintPosY

@@ -57,6 +57,7 @@ Partial Public Class mFrmMT2332
                 Case C_F設定
                     frm設定 = New FrmMT2332_設定
                     frm設定.ShowDialog()
+                    frm設定.Dispose()
                     frm設定 = Nothing
                     .CntFP.cntsubFP_Disp(1)
 
@@ -76,6 +77,7 @@ Partial Public Class mFrmMT2332
                         If mdecRec_Cnt > 0 Then
                             gintPrintType = 1
                             frmPT.ShowDialog()
+                            frmPT.Dispose()
                             frmPT = Nothing
                         End If
 
@@ -105,6 +107,7 @@ Partial Public Class mFrmMT2332
                             ' 5, 2 here, 3 for function 7.
                             gintPrintType = 2
                             frmPT.ShowDialog()
+                            frmPT.Dispose()
                             frmPT = Nothing
 
 
@@ -139,6 +142,7 @@ Partial Public Class mFrmMT2332
                             If intRet = 0 Then
                                 gintPrintType = 3
                                 frmPT.ShowDialog()
+                                frmPT.Dispose()
                                 frmPT = Nothing
                             End If
 

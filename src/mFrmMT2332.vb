@@ -491,8 +491,9 @@ Partial Public Class mFrmMT2332
 
             Catch ex As Exception
 
-                ' On a read or conversion failure subXml_to_項目Data is not reached and the form is
-                ' closed. Message 90,90 is shown only when FncGET_MSG finds it.
+                ' On a read or conversion failure subXml_to_項目Data is not reached and the program
+                ' ends, as Load does when it cannot start. Message 90,90 is shown only when
+                ' FncGET_MSG finds it.
                 With gobjCommDB
 
                     If .FncGET_MSG(90, 90) = True Then
@@ -503,6 +504,7 @@ Partial Public Class mFrmMT2332
 
                 sr.Close()
                 Me.Close()
+                End
             End Try
         Else
             'Xmlがない時、新規に作成
