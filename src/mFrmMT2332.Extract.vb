@@ -200,7 +200,7 @@ Partial Public Class mFrmMT2332
 
         NeFrm2 = Nothing
         '共通変数に退避
-        Call subdtbData_To_dtbMain_Syori(C_F実行)
+        Call subdtbData_To_dtbMain_Syori(12)
 
         NeFrm.CntFP.mcntFPintPbar(1) = 5
         NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示

@@ -61,13 +61,13 @@ Partial Public Class mFrmMT2332
                     frm設定 = Nothing
                     .CntFP.cntsubFP_Disp(1)
 
-                Case 1
+                Case C_F終了
                     ' The current staff member is kept before both forms close.
                     glngIni担当者 = .glngIni担当者
                     .Close()
                     Me.Close()
 
-                Case 5
+                Case C_F印刷
                     If fnc実行条件チェック() Then
 
                         'プリント実行処理
@@ -83,7 +83,7 @@ Partial Public Class mFrmMT2332
 
                     End If
 
-                Case 6
+                Case C_F即印刷
                     If fnc実行条件チェック() Then
 
                         'プリント実行処理
@@ -123,7 +123,7 @@ Partial Public Class mFrmMT2332
                         End If
                     End If
 
-                Case 7
+                Case C_FＰＤＦ
                     If fnc実行条件チェック() Then
 
 
@@ -154,7 +154,7 @@ Partial Public Class mFrmMT2332
                             .CntFP.cntsubFP_Disp(5)
                         End If
                     End If
-                Case 8
+                Case C_FＣＳＶ
                     If fnc実行条件チェック() Then
                         'プリント実行処理
                         subプリント実行処理()
@@ -185,11 +185,11 @@ Partial Public Class mFrmMT2332
         'プリント範囲オブジェクトへの参照をセット
         With frm
             ' Output is refused while the form's error flag is set; both refusals show message
-            ' number C_F設定.
+            ' number 17.
             If .mblnERR_On = True Then
 
                 With gobjCommDB
-                    If .FncGET_MSG(C_F設定, C_F設定) Then gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
+                    If .FncGET_MSG(17, 17) Then gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End With
                 .CntFP.cntsubFP_Disp(5)
                 fnc実行条件チェック = False
@@ -199,7 +199,7 @@ Partial Public Class mFrmMT2332
             ' At least one of the two check boxes must be on.
             If .chk1_1.Checked = False And .chk1_2.Checked = False Then
                 With gobjCommDB
-                    If .FncGET_MSG(C_F設定, C_F設定) Then gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
+                    If .FncGET_MSG(17, 17) Then gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End With
                 .CntFP.cntsubFP_Disp(5)
                 fnc実行条件チェック = False
@@ -405,7 +405,7 @@ Partial Public Class mFrmMT2332
             .gPara基本(3).intGroup = 0
             .gPara基本(8).intGroup = 1
 
-            .gPara取得(C_F担当).blnGetFlag = True
+            .gPara取得(13).blnGetFlag = True
             .gPara取得(14).blnGetFlag = True
             .gPara取得(15).blnGetFlag = True
             .gPara取得(16).blnGetFlag = True
@@ -495,7 +495,7 @@ Partial Public Class mFrmMT2332
 
             ' gudt項目Data and gPara基本 indexes do not line up: item 12 fills condition 9, item 9
             ' fills 10, item 10 fills 12, item 13 fills 19, item 14 fills 15 and item 15 fills 20.
-            If gudt項目Data(C_F実行).mintFlag = 1 Then
+            If gudt項目Data(12).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txtクラスFrom.Text) = 0 And CLng(gFrmプリント範囲.txtクラスTo.Text) >= 9999 Then
                 Else
                     .gPara基本(9).blnWhereFlag = True
@@ -526,13 +526,13 @@ Partial Public Class mFrmMT2332
             If gudt項目Data(10).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt得意先From.Text) = 0 And CLng(gFrmプリント範囲.txt得意先To.Text) >= 9999999999999 Then
                 Else
-                    .gPara基本(C_F実行).blnWhereFlag = True
-                    .gPara基本(C_F実行).lngFrom = CLng(gFrmプリント範囲.txt得意先From.Text)
-                    .gPara基本(C_F実行).lngTo = CLng(gFrmプリント範囲.txt得意先To.Text)
+                    .gPara基本(12).blnWhereFlag = True
+                    .gPara基本(12).lngFrom = CLng(gFrmプリント範囲.txt得意先From.Text)
+                    .gPara基本(12).lngTo = CLng(gFrmプリント範囲.txt得意先To.Text)
                 End If
             End If
 
-            If gudt項目Data(C_F担当).mintFlag = 1 Then
+            If gudt項目Data(13).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt委託From.Text) = 0 And CLng(gFrmプリント範囲.txt委託To.Text) = 999999999 Then
                 Else
                     .gPara基本(19).blnWhereFlag = True

@@ -74,10 +74,10 @@ Partial Public Class mFrmMT2332
                 For intROW = 0 To intMaxROW - 1
                     subRowData_Syori(11, frmCall.gudtOutTable_1.Rows(intROW))
                 Next
-            Case C_F実行
+            Case 12
                 Dim intMaxROW As Integer = frmCall.gudtOutTable_1.Rows.Count
                 For intROW = 0 To intMaxROW - 1
-                    subRowData_Syori(C_F実行, frmCall.gudtOutTable_1.Rows(intROW))
+                    subRowData_Syori(12, frmCall.gudtOutTable_1.Rows(intROW))
                 Next
 
         End Select
