@@ -45,34 +45,28 @@ Partial Public Class mFrmMT2332
         ' Monthly pass. It fetches the current month, then the same month one year earlier,
         ' through the shared gFrm集計明細 dialog. It sets progress steps 2 to 5 of the 6 set in
         ' subプリント実行処理.
-        Dim NeFrm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
+        Dim frm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
 
         Dim Re_DateFrom As Date
         Dim Re_DateTo As Date
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 2
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 2
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
-        Dim NeFrm3 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        gFrm集計明細.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart月日付
+        gFrm集計明細.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd月日付
+        gFrm集計明細.ShowDialog()
 
-        NeFrm3.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart月日付
-        NeFrm3.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd月日付
-        NeFrm3.ShowDialog()
+        ' gudtOutTable_1 holds only the latest dialog run.
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
-        ' NeFrm3 and NeFrm2 are the same global form, so gudtOutTable_1 holds only the latest
-        ' dialog run.
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm3.gudtOutTable_1.Rows.Count
-
-
-        ' This clears only the local reference; gFrm集計明細 stays alive for the prior-year pass.
-        NeFrm3 = Nothing
 
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(5)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 3
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 3
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ' These are reapplied before the range functions recompute, so both passes use the same
         ' week start, term start and closing day.
@@ -80,11 +74,11 @@ Partial Public Class mFrmMT2332
         ModMT2332_Main.gobj日付管理.mint期首 = ModMT2332_Main.gint期首
         ModMT2332_Main.gobj日付管理.mint締日 = ModMT2332_Main.gint締日
 
-        Re_DateFrom = CDate(NeFrm.txt日付From.Text)
+        Re_DateFrom = CDate(frm.txt日付From.Text)
         ' AddYears(-1) keeps the month and day, except that the 29th of February becomes the 28th.
         Re_DateFrom = Re_DateFrom.AddYears(-1)
 
-        Re_DateTo = CDate(NeFrm.txt日付From.Text)
+        Re_DateTo = CDate(frm.txt日付From.Text)
         Re_DateTo = Re_DateTo.AddYears(-1)
 
         ' CStr follows the current culture's short date format, so removing "/" gives yyyyMMdd
@@ -100,28 +94,25 @@ Partial Public Class mFrmMT2332
 
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 4
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
-
-        Dim NeFrm2 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        frm.CntFP.mcntFPintPbar(1) = 4
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ' Read only after Fnc日付範囲取得 and Fnc年月範囲取得, which recompute these month bounds from the
         ' year-earlier dates set above.
-        NeFrm2.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart月日付
-        NeFrm2.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd月日付
-        NeFrm2.ShowDialog()
+        gFrm集計明細.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart月日付
+        gFrm集計明細.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd月日付
+        gFrm集計明細.ShowDialog()
 
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm2.gudtOutTable_1.Rows.Count
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
 
-        NeFrm2 = Nothing
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(6)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 5
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 5
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
-        NeFrm = Nothing
+        frm = Nothing
 
     End Sub
 #End Region
@@ -136,42 +127,39 @@ Partial Public Class mFrmMT2332
         ' Custom-period pass. Unlike the month and week passes, the current pass takes its bounds
         ' straight from the date boxes. The prior-year pass uses the shifted day numbers, not week
         ' or month bounds.
-        Dim NeFrm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
+        Dim frm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
 
         Dim Re_DateFrom As Date
         Dim Re_DateTo As Date
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 2
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
-
-        Dim NeFrm3 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        frm.CntFP.mcntFPintPbar(1) = 2
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ' A box reading yyyy/MM/dd becomes yyyyMMdd as a Long. CLng throws if the box is empty or
         ' holds other text.
-        NeFrm3.gPara基本(1).lngFrom = CLng(Replace(ModMT2332_Main.gFrmプリント範囲.txt日付From.Text, "/", ""))
-        NeFrm3.gPara基本(1).lngTo = CLng(Replace(ModMT2332_Main.gFrmプリント範囲.txt日付To.Text, "/", ""))
-        NeFrm3.ShowDialog()
+        gFrm集計明細.gPara基本(1).lngFrom = CLng(Replace(ModMT2332_Main.gFrmプリント範囲.txt日付From.Text, "/", ""))
+        gFrm集計明細.gPara基本(1).lngTo = CLng(Replace(ModMT2332_Main.gFrmプリント範囲.txt日付To.Text, "/", ""))
+        gFrm集計明細.ShowDialog()
 
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm3.gudtOutTable_1.Rows.Count
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
 
-        NeFrm3 = Nothing
 
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(11)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 3
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 3
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ModMT2332_Main.gobj日付管理.mint週開始 = ModMT2332_Main.gintIni週開始曜日
         ModMT2332_Main.gobj日付管理.mint期首 = ModMT2332_Main.gint期首
         ModMT2332_Main.gobj日付管理.mint締日 = ModMT2332_Main.gint締日
 
-        Re_DateFrom = CDate(NeFrm.txt日付From.Text)
+        Re_DateFrom = CDate(frm.txt日付From.Text)
         Re_DateFrom = Re_DateFrom.AddYears(-1)
 
-        Re_DateTo = CDate(NeFrm.txt日付To.Text)
+        Re_DateTo = CDate(frm.txt日付To.Text)
         Re_DateTo = Re_DateTo.AddYears(-1)
 
         ModMT2332_Main.gobj日付管理.mintStartDate = CInt(Replace(CStr(Re_DateFrom), "/", ""))
@@ -185,27 +173,24 @@ Partial Public Class mFrmMT2332
 
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 4
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
-
-        Dim NeFrm2 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        frm.CntFP.mcntFPintPbar(1) = 4
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ' These are the year-earlier From and To set above.
-        NeFrm2.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStartDate
-        NeFrm2.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEndDate
-        NeFrm2.ShowDialog()
+        gFrm集計明細.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStartDate
+        gFrm集計明細.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEndDate
+        gFrm集計明細.ShowDialog()
 
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm2.gudtOutTable_1.Rows.Count
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
 
-        NeFrm2 = Nothing
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(12)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 5
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 5
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
-        NeFrm = Nothing
+        frm = Nothing
 
     End Sub
 #End Region
@@ -219,40 +204,37 @@ Partial Public Class mFrmMT2332
 
         ' Weekly pass. It follows the same two-pass order as the monthly one, with week bounds
         ' from gobj日付管理.
-        Dim NeFrm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
+        Dim frm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
 
         Dim Re_DateFrom As Date
         Dim Re_DateTo As Date
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 2
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 2
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
-        Dim NeFrm3 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        gFrm集計明細.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart週日付
+        gFrm集計明細.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd週日付
+        gFrm集計明細.ShowDialog()
 
-        NeFrm3.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart週日付
-        NeFrm3.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd週日付
-        NeFrm3.ShowDialog()
-
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm3.gudtOutTable_1.Rows.Count
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
 
-        NeFrm3 = Nothing
 
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(3)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 3
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 3
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ModMT2332_Main.gobj日付管理.mint週開始 = ModMT2332_Main.gintIni週開始曜日
         ModMT2332_Main.gobj日付管理.mint期首 = ModMT2332_Main.gint期首
         ModMT2332_Main.gobj日付管理.mint締日 = ModMT2332_Main.gint締日
 
-        Re_DateFrom = CDate(NeFrm.txt日付From.Text)
+        Re_DateFrom = CDate(frm.txt日付From.Text)
         Re_DateFrom = Re_DateFrom.AddYears(-1)
 
-        Re_DateTo = CDate(NeFrm.txt日付From.Text)
+        Re_DateTo = CDate(frm.txt日付From.Text)
         Re_DateTo = Re_DateTo.AddYears(-1)
 
         ModMT2332_Main.gobj日付管理.mintStartDate = CInt(Replace(CStr(Re_DateFrom), "/", ""))
@@ -266,27 +248,24 @@ Partial Public Class mFrmMT2332
 
         Call sub集計明細_共通項目作成()
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 4
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
-
-        Dim NeFrm2 As Frm集計明細.mFrm集計明細 = ModMT2332_Main.gFrm集計明細
+        frm.CntFP.mcntFPintPbar(1) = 4
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
         ' Read after the range functions, so these cover the week of the year-earlier date.
-        NeFrm2.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart週日付
-        NeFrm2.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd週日付
-        NeFrm2.ShowDialog()
+        gFrm集計明細.gPara基本(1).lngFrom = ModMT2332_Main.gobj日付管理.mintStart週日付
+        gFrm集計明細.gPara基本(1).lngTo = ModMT2332_Main.gobj日付管理.mintEnd週日付
+        gFrm集計明細.ShowDialog()
 
-        mdecRec_Cnt = mdecRec_Cnt + NeFrm2.gudtOutTable_1.Rows.Count
+        mdecRec_Cnt = mdecRec_Cnt + gFrm集計明細.gudtOutTable_1.Rows.Count
 
 
-        NeFrm2 = Nothing
         '共通変数に退避
         Call subdtbData_To_dtbMain_Syori(4)
 
-        NeFrm.CntFP.mcntFPintPbar(1) = 5
-        NeFrm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
+        frm.CntFP.mcntFPintPbar(1) = 5
+        frm.CntFP.cntsubFP_Disp(6)                        '進捗状況表示
 
-        NeFrm = Nothing
+        frm = Nothing
 
     End Sub
 #End Region
@@ -325,7 +304,6 @@ Partial Public Class mFrmMT2332
         gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
         gobjCommDB.pfcCSV_Write_Main()
-        Dim m_strファイル名 As String = gobjCommDB.mstrCSV_Write_File_Name
         Dim lngStatus As Integer = gobjCommDB.mintCSV_Write_Status
 
         ' Status 0 means the name is confirmed, 1 cancelled, 2 overwrite declined, and anything
@@ -386,14 +364,14 @@ Partial Public Class mFrmMT2332
 
         Dim drwView As DataRowView
 
-        Dim NeFrm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
+        Dim frm As Frmプリント範囲.mFrmプリント範囲 = ModMT2332_Main.gFrmプリント範囲
         ' There are 6 progress steps in total. The passes set steps 2 to 5 and the end sets 6.
-        NeFrm.CntFP.mcntFPintPbar(0) = 6
+        frm.CntFP.mcntFPintPbar(0) = 6
         '開始ステータス
 
         'プログレスバー初期化
-        NeFrm.CntFP.mcntFPintPbar(1) = 1
-        NeFrm.CntFP.cntsubFP_Disp(6)
+        frm.CntFP.mcntFPintPbar(1) = 1
+        frm.CntFP.cntsubFP_Disp(6)
 
         With ModMT2332_Main.gobjCommDB
             If .FncGET_MSG(37, 37) = True Then
@@ -402,8 +380,8 @@ Partial Public Class mFrmMT2332
         End With
         gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
 
-        ModMT2332_Main.gblnItemTenpo = NeFrm.chk1_1.Checked
-        ModMT2332_Main.gblnAllTenpo = NeFrm.chk1_2.Checked
+        ModMT2332_Main.gblnItemTenpo = frm.chk1_1.Checked
+        ModMT2332_Main.gblnAllTenpo = frm.chk1_2.Checked
 
         ' Both shared tables are emptied first, so rows from an earlier run never mix into this
         ' one.
@@ -417,8 +395,8 @@ Partial Public Class mFrmMT2332
 
         ' Seeds the date manager from the entered date. The range functions below derive the week
         ' and month bounds that the passes read.
-        ModMT2332_Main.gobj日付管理.mintStartDate = CInt(Replace(CType(NeFrm.txt日付From, TextBox).Text, "/", ""))
-        ModMT2332_Main.gobj日付管理.mintEndDate = CInt(Replace(CType(NeFrm.txt日付From, TextBox).Text, "/", ""))
+        ModMT2332_Main.gobj日付管理.mintStartDate = CInt(Replace(frm.txt日付From.Text, "/", ""))
+        ModMT2332_Main.gobj日付管理.mintEndDate = CInt(Replace(frm.txt日付From.Text, "/", ""))
         '日付範囲項目値取得
         ModMT2332_Main.gobj日付管理.Fnc日付範囲取得()
 
@@ -439,8 +417,8 @@ Partial Public Class mFrmMT2332
                 ModMT2332_Main.gobjMaker.FncMAKER_DataTable_Get_A(gdtbMain, _
                                                        ModMT2332_Main.gblnItemTenpo, _
                                                        ModMT2332_Main.gblnAllTenpo, _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txt店舗To, TextBox).Text), _
+                                                       CInt(frm.txt店舗From.Text), _
+                                                       CInt(frm.txt店舗To.Text), _
                                                        0, _
                                                        999999999)
 
@@ -448,8 +426,8 @@ Partial Public Class mFrmMT2332
                 ModMT2332_Main.gobjMaker.FncMAKER_DataTable_Get_A(gdtbMain, _
                                                        ModMT2332_Main.gblnItemTenpo, _
                                                        ModMT2332_Main.gblnAllTenpo, _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
+                                                       CInt(frm.txt店舗From.Text), _
+                                                       CInt(frm.txt店舗From.Text), _
                                                         0, _
                                                        999999999)
 
@@ -463,18 +441,18 @@ Partial Public Class mFrmMT2332
                 ModMT2332_Main.gobjMaker.FncMAKER_DataTable_Get_A(gdtbMain, _
                                                        ModMT2332_Main.gblnItemTenpo, _
                                                        ModMT2332_Main.gblnAllTenpo, _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txt店舗To, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txtメーカーFrom, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txtメーカーTo, TextBox).Text))
+                                                       CInt(frm.txt店舗From.Text), _
+                                                       CInt(frm.txt店舗To.Text), _
+                                                       CInt(frm.txtメーカーFrom.Text), _
+                                                       CInt(frm.txtメーカーTo.Text))
             Else
                 ModMT2332_Main.gobjMaker.FncMAKER_DataTable_Get_A(gdtbMain, _
                                                        ModMT2332_Main.gblnItemTenpo, _
                                                        ModMT2332_Main.gblnAllTenpo, _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txt店舗From, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txtメーカーFrom, TextBox).Text), _
-                                                       CInt(CType(NeFrm.txtメーカーTo, TextBox).Text))
+                                                       CInt(frm.txt店舗From.Text), _
+                                                       CInt(frm.txt店舗From.Text), _
+                                                       CInt(frm.txtメーカーFrom.Text), _
+                                                       CInt(frm.txtメーカーTo.Text))
             End If
 
         End If
@@ -497,8 +475,8 @@ Partial Public Class mFrmMT2332
 
         '終了ステータス
         'プログレスバー初期化
-        NeFrm.CntFP.mcntFPintPbar(1) = 6
-        NeFrm.CntFP.cntsubFP_Disp(6)
+        frm.CntFP.mcntFPintPbar(1) = 6
+        frm.CntFP.cntsubFP_Disp(6)
         'ｿｰﾄ
         dtbView = ModMT2332_Main.gdtbMain.DefaultView
         ' Clone copies the columns only; the loop below adds rows in view order.
@@ -523,8 +501,8 @@ Partial Public Class mFrmMT2332
         ModMT2332_Main.gdtbMain = dtbMain
 
 
-        NeFrm.CntFP.mcntFPstrMsg = ""
-        NeFrm.CntFP.cntsubFP_Disp(5)
+        frm.CntFP.mcntFPstrMsg = ""
+        frm.CntFP.cntsubFP_Disp(5)
 
         ' The count comes from the sorted table, replacing the per-pass sums, and is the only
         ' thing the empty check uses.
@@ -539,18 +517,18 @@ Partial Public Class mFrmMT2332
                 End If
             End With
             ' Focus goes back to the first enabled range box so the range can be corrected.
-            If NeFrm.txt店舗From.Enabled = True Then
-                NeFrm.txt店舗From.Focus()
+            If frm.txt店舗From.Enabled = True Then
+                frm.txt店舗From.Focus()
             Else
-                NeFrm.txt日付From.Focus()
+                frm.txt日付From.Focus()
             End If
 
             ' Progress is reset to 0 when nothing was found.
-            NeFrm.CntFP.mcntFPintPbar(1) = 0
-            NeFrm.CntFP.cntsubFP_Disp(6)
+            frm.CntFP.mcntFPintPbar(1) = 0
+            frm.CntFP.cntsubFP_Disp(6)
         End If
 
-        NeFrm = Nothing
+        frm = Nothing
 
 
     End Sub
