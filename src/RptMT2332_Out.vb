@@ -22,7 +22,7 @@ Public Class RptMT2332_Out
     ''' DataInitialize sets this to 0 before any row is formatted, so this starting value is never
     ''' seen by Detail_Format.
     ''' </summary>
-    Private i As Integer = 1
+    Private mintStripe As Integer = 1
     Private mintGyo As Integer
     Private mintDataMax As Integer
     ''' <summary>
@@ -31,7 +31,7 @@ Public Class RptMT2332_Out
     ''' and rows added later are not printed. An empty table gives 0, and the first FetchData ends
     ''' the report.
     ''' </summary>
-    Private mintDitailMax As Integer = gdtbMain.Rows.Count
+    Private mintDetailMax As Integer = gdtbMain.Rows.Count
     Private mintMaxPage As Integer
     Private mintPage As Integer
     Private mbln1LinePrint As Boolean
@@ -130,7 +130,7 @@ Public Class RptMT2332_Out
 
         ' The counter is reset here, before any row is formatted, so the first detail line of the
         ' report gets the WhiteSmoke band.
-        i = 0
+        mintStripe = 0
         mintPage = 0
         mintGyo = 0
         mbln1LinePrint = True
@@ -144,23 +144,17 @@ Public Class RptMT2332_Out
 
         'プログレスバー
 
-        gcntFP.mcntFPintPbar(0) = mintDitailMax
+        gcntFP.mcntFPintPbar(0) = mintDetailMax
     End Sub
 
     ''' <summary>
     ''' Supplies one gdtbMain row per call. The row is copied into the report fields, then the
     ''' cursor moves on; setting EOF to True ends the data.
     ''' </summary>
-    Private Sub RptMT2332_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
-        Dim intHead As Integer
-        Dim i_cnt As Integer
-        intHead = gdtbMain.Columns.Count
-
-        i_cnt = 0
-
-        ' Past the last row, or at once when the table is empty and mintDitailMax is 0, the report
+    Private Sub RptMT2332_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
+        ' Past the last row, or at once when the table is empty and mintDetailMax is 0, the report
         ' stops and nothing below runs.
-        If mintI > (mintDitailMax - 1) Then
+        If mintI > (mintDetailMax - 1) Then
             eArgs.EOF = True
             Exit Sub
         End If
@@ -235,7 +229,7 @@ Public Class RptMT2332_Out
         ' the failing row.
         mintI = mintI + 1
 
-        ' Current progress value, measured against the maximum set to mintDitailMax in
+        ' Current progress value, measured against the maximum set to mintDetailMax in
         ' DataInitialize.
         gcntFP.mcntFPintPbar(1) = mintI
         gcntFP.cntsubFP_Disp(6)
@@ -252,38 +246,38 @@ Public Class RptMT2332_Out
     ''' </summary>
     Private Sub sub検索条件設定処理()
         Dim intmax As Integer
-        Dim dtbTilet As DataTable
+        Dim dtbTitle As DataTable
         Dim dataView As DataView
-        Dim dtbTilet_New As DataTable
-        Dim TilStr As String
+        Dim dtbTitle_New As DataTable
+        Dim strSortKey As String
         Dim drv As DataRowView
 
         Dim intNo As Integer
 
-        dtbTilet = New DataTable
-        TilStr = " POSY "
+        dtbTitle = New DataTable
+        strSortKey = " POSY "
 
         ' The columns and their defaults must exist before any row is added.
-        subdtbTilet_New_Set(dtbTilet)               '検索条件テーブル設定
+        subdtbTitle_New_Set(dtbTitle)               '検索条件テーブル設定
         ' intmax tracks the last row index. It stays -1 when no criterion is active, and then the
         ' label loop in Sub検索条件設定 runs zero times.
         intmax = -1
-        Call Sub検索条件格納(dtbTilet, intmax)      '検索条件格納
-        dataView = dtbTilet.DefaultView             'データビュー生成
+        Call Sub検索条件格納(dtbTitle, intmax)      '検索条件格納
+        dataView = dtbTitle.DefaultView             'データビュー生成
         ' The view sorts only its own index. The rows are copied in view order into a clone, which
         ' has the same columns and defaults, because Sub検索条件設定 reads Rows(i) by position and that
         ' position must follow POSY ascending.
-        dtbTilet_New = dtbTilet.Clone
-        dataView.Sort = TilStr                      'データビュー　ソート
+        dtbTitle_New = dtbTitle.Clone
+        dataView.Sort = strSortKey                      'データビュー　ソート
 
         For Each drv In dataView
-            dtbTilet_New.ImportRow(drv.Row)
+            dtbTitle_New.ImportRow(drv.Row)
         Next
-        Call dtbTilet.Clear()
-        dtbTilet = dtbTilet_New
+        Call dtbTitle.Clear()
+        dtbTitle = dtbTitle_New
         ' intmax still equals the row count minus one, since the copy holds exactly the same rows.
-        Call Sub検索条件設定(dtbTilet, intmax)      '検索条件設定
-        dtbTilet = Nothing
+        Call Sub検索条件設定(dtbTitle, intmax)      '検索条件設定
+        dtbTitle = Nothing
 
         '***************************************
         'ラジオボタン項目設定
@@ -387,7 +381,7 @@ Public Class RptMT2332_Out
     ''' row for a fixed store, the date row with its To box hidden) read 0 instead of DBNull, which
     ''' CInt in Sub検索条件設定 could not convert. TO on those rows reads "".
     ''' </summary>
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
         Call dtbtitle.Clear()
         Call dtbtitle.Columns.Add("NAME", GetType(String))
         Call dtbtitle.Columns.Add("POSY", GetType(Integer))
@@ -412,8 +406,6 @@ Public Class RptMT2332_Out
     Private Sub Sub検索条件格納(ByRef dtbTitle As DataTable, ByRef intJ As Integer)
 
         Dim drow As DataRow
-        ' A local i; it shadows the stripe counter field, so this loop does not disturb the band
-        ' colours.
         Dim i As Integer
 
         For i = FRM_PRINT_NO.PRINT_POS_TENPO To FRM_PRINT_NO.PRINT_POS_YYMMDD5
@@ -907,12 +899,12 @@ Public Class RptMT2332_Out
         Detail.AddBookmark("(店舗：" & Me.txtTENPO_KEY.Text & ")" & Me.lblH_TENPO_NM.Text & "\(メーカー：" & Me.txtMAKER_CD.Text & ")" & Me.txtMAKER_NM.Text)
         ' Even counts get WhiteSmoke and odd counts get White. The counter is set to 0 in
         ' DataInitialize and after every store footer, so each store's first line is WhiteSmoke.
-        If i Mod 2 = 0 Then
+        If mintStripe Mod 2 = 0 Then
             Detail.BackColor = System.Drawing.Color.WhiteSmoke
         Else
             Detail.BackColor = System.Drawing.Color.White
         End If
-        i = i + 1
+        mintStripe = mintStripe + 1
     End Sub
 
     ''' <summary>
@@ -936,7 +928,7 @@ Public Class RptMT2332_Out
                 Call sub店舗計期間ﾃﾞｰﾀ設定()
         End Select
         ' Restarts the stripe sequence for the next store.
-        i = 0
+        mintStripe = 0
     End Sub
 
 #Region "データ設定"
