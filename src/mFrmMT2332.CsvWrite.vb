@@ -85,7 +85,6 @@ Partial Public Class mFrmMT2332
     '*  備考　　  :
     '********************************************************************************
     Private Sub subＣＳＶ書出処理()
-        Dim strCancelFlag As String
         Dim intStatus As Integer
 
         '実行確認メッセージを取得し出力
@@ -113,7 +112,6 @@ Partial Public Class mFrmMT2332
 
         '-- ＣＳＶ書出し処理 ---------------------------------------
         gobjCommDB.pfcCSV_Write_Main()
-        strCancelFlag = gobjCommDB.mstrCSV_Write_File_Name
         intStatus = gobjCommDB.mintCSV_Write_Status
 
 
@@ -245,24 +243,22 @@ Partial Public Class mFrmMT2332
     '*  引き数　  ；  なし
     '********************************************************************************
     Private Function fncCSV_Write_Item() As Boolean
-        Dim mintColNo As Integer            '列番号（開始：全て）
-        Dim mintRowNo As Integer            '行カウンタ
+        Dim intRowNo As Integer            '行カウンタ
 
         '全件数を出力
-        mintColNo = gdtbMain.Columns.Count
-        mintRowNo = 0
+        intRowNo = 0
         ' The progress maximum is the row count, and the current position advances once per row
         ' before that row is built.
         gFrmプリント範囲.CntFP.mcntFPintPbar(0) = gdtbMain.Rows.Count
-        gFrmプリント範囲.CntFP.mcntFPintPbar(1) = mintRowNo
+        gFrmプリント範囲.CntFP.mcntFPintPbar(1) = intRowNo
 
         ' The result is True before the loop starts, so an empty gdtbMain returns True after only
         ' the headers have been written.
         fncCSV_Write_Item = True                    '正常終了
 
         For Each mRow In gdtbMain.Rows                  '行方向のループ
-            mintRowNo = mintRowNo + 1
-            gFrmプリント範囲.CntFP.mcntFPintPbar(1) = mintRowNo
+            intRowNo = intRowNo + 1
+            gFrmプリント範囲.CntFP.mcntFPintPbar(1) = intRowNo
             gFrmプリント範囲.CntFP.cntsubFP_Disp(6)
 
             mstrData = ""
@@ -282,17 +278,17 @@ Partial Public Class mFrmMT2332
 
             '基本
             Select Case gintRbnFlag2
-                Case Is = 1    '日次
+                Case 1    '日次
                     Call sub日次CSVﾃﾞｰﾀ設定()
-                Case Is = 2    '週
+                Case 2    '週
                     Call sub週CSVﾃﾞｰﾀ設定()
-                Case Is = 3    '月次
+                Case 3    '月次
                     Call sub月次CSVﾃﾞｰﾀ設定()
-                Case Is = 4    '４半期
+                Case 4    '４半期
                     Call sub4半期CSVﾃﾞｰﾀ設定()
-                Case Is = 5    '年次
+                Case 5    '年次
                     Call sub年次CSVﾃﾞｰﾀ設定()
-                Case Is = 6    '期間
+                Case 6    '期間
                     Call sub期間CSVﾃﾞｰﾀ設定()
             End Select
 

@@ -95,7 +95,7 @@ Partial Public Class mFrmMT2332
     '   Summary : 取得した筆を整形する
     '
     '   Detail : dtbMainに取得した筆を設定する
-    Private Sub subRowData_Syori(ByVal intTYpe As Integer, ByVal dROW As DataRow)
+    Private Sub subRowData_Syori(ByVal intType As Integer, ByVal dROW As DataRow)
         Dim strKey(1) As Object
 
         gItemData.intTENPO = dROW.Item("GTENPO")
@@ -137,9 +137,9 @@ Partial Public Class mFrmMT2332
             dtrFind = gdtbMain.Rows.Find(strKey)
 
             If dtrFind Is Nothing Then
-                Call subMain_Insert(intTYpe)
+                Call subMain_Insert(intType)
             Else
-                subMain_Update(intTYpe, dtrFind)
+                subMain_Update(intType, dtrFind)
             End If
 
         End If
@@ -154,9 +154,9 @@ Partial Public Class mFrmMT2332
             strKey(1) = gItemData.intMaker
             dtrFind = gdtbMain.Rows.Find(strKey)
             If dtrFind Is Nothing Then
-                Call subMain_Insert(intTYpe)
+                Call subMain_Insert(intType)
             Else
-                Call subMain_Update(intTYpe, dtrFind)
+                Call subMain_Update(intType, dtrFind)
             End If
         End If
 
@@ -171,7 +171,7 @@ Partial Public Class mFrmMT2332
     '   Summary : メインテーブルにINSERT
     '       
     '   Detail : メインテーブルに無かったデータをINSERTする
-    Private Sub subMain_Insert(ByVal intType As System.Int32)
+    Private Sub subMain_Insert(ByVal intType As Integer)
 
         'クラス間以降用メモリ確保
         Dim dROW As DataRow = gdtbMain.NewRow

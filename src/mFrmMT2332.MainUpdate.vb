@@ -25,7 +25,7 @@ Partial Public Class mFrmMT2332
             ' the column prefix differs. A new figure therefore has to be added to every case and
             ' to the row's table. A name with no matching column makes the DataRow indexer throw
             ' ArgumentException.
-            Case Is = 1
+            Case 1
                 ' CDec throws InvalidCastException on DBNull, so every column touched here must
                 ' already hold a number, such as 0, before the first call. A new summary row has
                 ' to be initialised, not left null. If any line throws (a null column, a missing
@@ -54,7 +54,7 @@ Partial Public Class mFrmMT2332
                 rowFind("D_TOTAL_DKEI") = CDec(rowFind("D_TOTAL_DKEI")) + gItemData.decTotal_Dkei
 
             ' Same sixteen fields as case 1, written under the W prefix.
-            Case Is = 3
+            Case 3
                 rowFind("W_KOSU") = CDec(rowFind("W_KOSU")) + gItemData.decKosu
                 rowFind("W_UKEI") = CDec(rowFind("W_UKEI")) + gItemData.decUkei
                 rowFind("W_DKEI") = CDec(rowFind("W_DKEI")) + gItemData.decDkei
@@ -72,7 +72,7 @@ Partial Public Class mFrmMT2332
                 rowFind("W_TOTAL_UKEI") = CDec(rowFind("W_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("W_TOTAL_DKEI") = CDec(rowFind("W_TOTAL_DKEI")) + gItemData.decTotal_Dkei
 
-            Case Is = 5
+            Case 5
                 rowFind("M_KOSU") = CDec(rowFind("M_KOSU")) + gItemData.decKosu
                 rowFind("M_UKEI") = CDec(rowFind("M_UKEI")) + gItemData.decUkei
                 rowFind("M_DKEI") = CDec(rowFind("M_DKEI")) + gItemData.decDkei
@@ -90,7 +90,7 @@ Partial Public Class mFrmMT2332
                 rowFind("M_TOTAL_UKEI") = CDec(rowFind("M_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("M_TOTAL_DKEI") = CDec(rowFind("M_TOTAL_DKEI")) + gItemData.decTotal_Dkei
 
-            Case Is = 7
+            Case 7
                 rowFind("K_KOSU") = CDec(rowFind("K_KOSU")) + gItemData.decKosu
                 rowFind("K_UKEI") = CDec(rowFind("K_UKEI")) + gItemData.decUkei
                 rowFind("K_DKEI") = CDec(rowFind("K_DKEI")) + gItemData.decDkei
@@ -108,7 +108,7 @@ Partial Public Class mFrmMT2332
                 rowFind("K_TOTAL_UKEI") = CDec(rowFind("K_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("K_TOTAL_DKEI") = CDec(rowFind("K_TOTAL_DKEI")) + gItemData.decTotal_Dkei
 
-            Case Is = 9
+            Case 9
                 rowFind("Y_KOSU") = CDec(rowFind("Y_KOSU")) + gItemData.decKosu
                 rowFind("Y_UKEI") = CDec(rowFind("Y_UKEI")) + gItemData.decUkei
                 rowFind("Y_DKEI") = CDec(rowFind("Y_DKEI")) + gItemData.decDkei
@@ -128,7 +128,7 @@ Partial Public Class mFrmMT2332
 
             ' KK is a separate prefix from K, so case 11 never touches the K columns written by
             ' case 7. The same holds for ZKK and ZK in cases 12 and 8.
-            Case Is = 11
+            Case 11
                 rowFind("KK_KOSU") = CDec(rowFind("KK_KOSU")) + gItemData.decKosu
                 rowFind("KK_UKEI") = CDec(rowFind("KK_UKEI")) + gItemData.decUkei
                 rowFind("KK_DKEI") = CDec(rowFind("KK_DKEI")) + gItemData.decDkei
@@ -148,7 +148,7 @@ Partial Public Class mFrmMT2332
 
             ' The even cases never write a YOSAN column. Their sets have fifteen columns against
             ' sixteen in the odd cases, so gItemData.decYosan is not used for these values.
-            Case Is = 2
+            Case 2
                 rowFind("ZD_KOSU") = CDec(rowFind("ZD_KOSU")) + gItemData.decKosu
                 rowFind("ZD_UKEI") = CDec(rowFind("ZD_UKEI")) + gItemData.decUkei
                 rowFind("ZD_DKEI") = CDec(rowFind("ZD_DKEI")) + gItemData.decDkei
@@ -166,7 +166,7 @@ Partial Public Class mFrmMT2332
                 rowFind("ZD_TOTAL_DKEI") = CDec(rowFind("ZD_TOTAL_DKEI")) + gItemData.decTotal_Dkei
             ' Same fifteen fields as case 2, written under the ZW prefix. It keeps the pairing of
             ' case 3 with case 4.
-            Case Is = 4
+            Case 4
                 rowFind("ZW_KOSU") = CDec(rowFind("ZW_KOSU")) + gItemData.decKosu
                 rowFind("ZW_UKEI") = CDec(rowFind("ZW_UKEI")) + gItemData.decUkei
                 rowFind("ZW_DKEI") = CDec(rowFind("ZW_DKEI")) + gItemData.decDkei
@@ -182,7 +182,7 @@ Partial Public Class mFrmMT2332
                 rowFind("ZW_TOTAL_KOSU") = CDec(rowFind("ZW_TOTAL_KOSU")) + gItemData.decTotal_Kosu
                 rowFind("ZW_TOTAL_UKEI") = CDec(rowFind("ZW_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("ZW_TOTAL_DKEI") = CDec(rowFind("ZW_TOTAL_DKEI")) + gItemData.decTotal_Dkei
-            Case Is = 6
+            Case 6
                 rowFind("ZM_KOSU") = CDec(rowFind("ZM_KOSU")) + gItemData.decKosu
                 rowFind("ZM_UKEI") = CDec(rowFind("ZM_UKEI")) + gItemData.decUkei
                 rowFind("ZM_DKEI") = CDec(rowFind("ZM_DKEI")) + gItemData.decDkei
@@ -198,7 +198,7 @@ Partial Public Class mFrmMT2332
                 rowFind("ZM_TOTAL_KOSU") = CDec(rowFind("ZM_TOTAL_KOSU")) + gItemData.decTotal_Kosu
                 rowFind("ZM_TOTAL_UKEI") = CDec(rowFind("ZM_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("ZM_TOTAL_DKEI") = CDec(rowFind("ZM_TOTAL_DKEI")) + gItemData.decTotal_Dkei
-            Case Is = 8
+            Case 8
                 rowFind("ZK_KOSU") = CDec(rowFind("ZK_KOSU")) + gItemData.decKosu
                 rowFind("ZK_UKEI") = CDec(rowFind("ZK_UKEI")) + gItemData.decUkei
                 rowFind("ZK_DKEI") = CDec(rowFind("ZK_DKEI")) + gItemData.decDkei
@@ -214,7 +214,7 @@ Partial Public Class mFrmMT2332
                 rowFind("ZK_TOTAL_KOSU") = CDec(rowFind("ZK_TOTAL_KOSU")) + gItemData.decTotal_Kosu
                 rowFind("ZK_TOTAL_UKEI") = CDec(rowFind("ZK_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("ZK_TOTAL_DKEI") = CDec(rowFind("ZK_TOTAL_DKEI")) + gItemData.decTotal_Dkei
-            Case Is = 10
+            Case 10
                 rowFind("ZY_KOSU") = CDec(rowFind("ZY_KOSU")) + gItemData.decKosu
                 rowFind("ZY_UKEI") = CDec(rowFind("ZY_UKEI")) + gItemData.decUkei
                 rowFind("ZY_DKEI") = CDec(rowFind("ZY_DKEI")) + gItemData.decDkei
@@ -230,7 +230,7 @@ Partial Public Class mFrmMT2332
                 rowFind("ZY_TOTAL_KOSU") = CDec(rowFind("ZY_TOTAL_KOSU")) + gItemData.decTotal_Kosu
                 rowFind("ZY_TOTAL_UKEI") = CDec(rowFind("ZY_TOTAL_UKEI")) + gItemData.decTotal_Ukei
                 rowFind("ZY_TOTAL_DKEI") = CDec(rowFind("ZY_TOTAL_DKEI")) + gItemData.decTotal_Dkei
-            Case Is = 12
+            Case 12
                 rowFind("ZKK_KOSU") = CDec(rowFind("ZKK_KOSU")) + gItemData.decKosu
                 rowFind("ZKK_UKEI") = CDec(rowFind("ZKK_UKEI")) + gItemData.decUkei
                 rowFind("ZKK_DKEI") = CDec(rowFind("ZKK_DKEI")) + gItemData.decDkei

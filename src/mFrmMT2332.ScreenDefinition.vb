@@ -120,9 +120,7 @@ Partial Public Class mFrmMT2332
 	''' 15, with the title in slot 0. Check boxes, radio groups and report headers start at slot 1.
 	''' </summary>
 	Private Sub subXml_to_項目Data()
-		Dim Ctl As Control
 		Dim strData() As String
-		Dim intI As Integer
 
         gudt項目Data(0).mintHome = 14
 
