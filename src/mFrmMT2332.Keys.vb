@@ -420,7 +420,7 @@ Partial Public Class mFrmMT2332
             '-> パラメータセット
 
             '店コードFrom～Toｾｯﾄ
-            If gudt項目Data(1).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_TENPO).mintFlag = 1 Then
                 ' With 99999 as the configured store the user's range is used, and 0 to 99999 or
                 ' more means no store filter; any other configured store locks both bounds to it.
                 If gintIni処理店舗 = 99999 Then
@@ -444,7 +444,7 @@ Partial Public Class mFrmMT2332
             .gPara基本(1).blnWhereFlag = True
 
 
-            If gudt項目Data(4).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_BUNRUI1).mintFlag = 1 Then
                 ' A filter is applied only when its item flag is 1 and the range is not the full 0
                 ' to maximum; the empty branch leaves blnWhereFlag as subPara_new set it.
                 If CLng(gFrmプリント範囲.txt大分類From.Text) = 0 And CLng(gFrmプリント範囲.txt大分類To.Text) >= 9999 Then
@@ -456,7 +456,7 @@ Partial Public Class mFrmMT2332
             End If
 
 
-            If gudt項目Data(5).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_BUNRUI2).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt分類From.Text) = 0 And CLng(gFrmプリント範囲.txt分類To.Text) >= 9999 Then
                 Else
                     .gPara基本(5).blnWhereFlag = True
@@ -466,7 +466,7 @@ Partial Public Class mFrmMT2332
             End If
 
 
-            If gudt項目Data(6).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_BUNRUI3).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt部門From.Text) = 0 And CLng(gFrmプリント範囲.txt部門To.Text) >= 9999 Then
                 Else
                     .gPara基本(6).blnWhereFlag = True
@@ -475,7 +475,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(7).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_SIIRE).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt仕入先From.Text) = 0 And CLng(gFrmプリント範囲.txt仕入先To.Text) >= 999999 Then
                 Else
                     .gPara基本(7).blnWhereFlag = True
@@ -484,7 +484,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(8).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_MAKER).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txtメーカーFrom.Text) = 0 And CLng(gFrmプリント範囲.txtメーカーTo.Text) >= 999999999 Then
                 Else
                     .gPara基本(8).blnWhereFlag = True
@@ -495,7 +495,7 @@ Partial Public Class mFrmMT2332
 
             ' gudt項目Data and gPara基本 indexes do not line up: item 12 fills condition 9, item 9
             ' fills 10, item 10 fills 12, item 13 fills 19, item 14 fills 15 and item 15 fills 20.
-            If gudt項目Data(12).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_CLASS).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txtクラスFrom.Text) = 0 And CLng(gFrmプリント範囲.txtクラスTo.Text) >= 9999 Then
                 Else
                     .gPara基本(9).blnWhereFlag = True
@@ -504,7 +504,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(9).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_SYOHIN).mintFlag = 1 Then
                 ' This bound has 13 digits, beyond Integer but within Long, which CLng returns.
                 If CLng(gFrmプリント範囲.txt商品From.Text) = 0 And CLng(gFrmプリント範囲.txt商品To.Text) >= 9999999999999 Then
                 Else
@@ -514,7 +514,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(11).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_TANTO).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt担当者From.Text) = 0 And CLng(gFrmプリント範囲.txt担当者To.Text) >= 9999999999999 Then
                 Else
                     .gPara基本(11).blnWhereFlag = True
@@ -523,7 +523,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(10).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_TOKU).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt得意先From.Text) = 0 And CLng(gFrmプリント範囲.txt得意先To.Text) >= 9999999999999 Then
                 Else
                     .gPara基本(12).blnWhereFlag = True
@@ -532,7 +532,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(13).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_ITAKU).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txt委託From.Text) = 0 And CLng(gFrmプリント範囲.txt委託To.Text) = 999999999 Then
                 Else
                     .gPara基本(19).blnWhereFlag = True
@@ -541,7 +541,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(14).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_REPO).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txtレポートFrom.Text) = 0 And CLng(gFrmプリント範囲.txtレポートTo.Text) >= 9999 Then
                 Else
                     .gPara基本(15).blnWhereFlag = True
@@ -550,7 +550,7 @@ Partial Public Class mFrmMT2332
                 End If
             End If
 
-            If gudt項目Data(15).mintFlag = 1 Then
+            If gudt項目Data(FRM_PRINT_NO.PRINT_POS_REGINO).mintFlag = 1 Then
                 If CLng(gFrmプリント範囲.txtレジFrom.Text) = 0 And CLng(gFrmプリント範囲.txtレジTo.Text) >= 9999 Then
                 Else
                     .gPara基本(20).blnWhereFlag = True

@@ -246,7 +246,7 @@ Partial Public Class mFrmMT2332
     Private Sub gFrmプリント範囲_ShownGo()
         ' SelectAll lets the first keystroke in txt年月From replace its whole text.
         If gintIni処理店舗 <> 99999 Then
-            gFrmプリント範囲.gudt項目Data(1).mintToTxtFlag = 0
+            gFrmプリント範囲.gudt項目Data(FRM_PRINT_NO.PRINT_POS_TENPO).mintToTxtFlag = 0
             gFrmプリント範囲.txt年月From.SelectAll()
         End If
     End Sub
@@ -406,7 +406,7 @@ Partial Public Class mFrmMT2332
             Dim intIndex As Integer
 
 		    'コマンドでの抽出条件ラジオボタン設定
-		    intIndex = 2
+		    intIndex = FRM_RADIO_NO.RBN2_TYPE
 
 		    If .gudtラジオボックス項目Data(intIndex).mintFlag = 1 Then
 			    If gudtCommandData(1).mstrConnand = Nothing Then
